@@ -1,0 +1,60 @@
+Imports System.Runtime.Serialization
+
+Namespace www.fns.usda.gov.wic.universal2014
+<System.Diagnostics.DebuggerStepThroughAttribute(),  _
+ System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+ System.Runtime.Serialization.DataContractAttribute(Name:="GetRedemptionHistoryResult", [Namespace]:="http://www.fns.usda.gov/wic/universal2014")>  _
+Partial Public Class GetRedemptionHistoryResult
+    Inherits Object
+    Implements System.Runtime.Serialization.IExtensibleDataObject
+    
+    ''' <summary>
+    ''' Unknown elements are kept here and written back when this result is serialized again.
+    ''' </summary>
+    <System.NonSerializedAttribute()>  _
+    Private extensionDataField As System.Runtime.Serialization.ExtensionDataObject
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private MessageHeaderField As MessageHeaderObject
+    
+    ''' <summary>
+    ''' Nothing, not an empty array, when no Redemptions element arrives.
+    ''' </summary>
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private RedemptionsField() As RedemptionActivityObject
+    
+    <Global.System.ComponentModel.BrowsableAttribute(false)>  _
+    Public Property ExtensionData() As System.Runtime.Serialization.ExtensionDataObject Implements System.Runtime.Serialization.IExtensibleDataObject.ExtensionData
+        Get
+            Return Me.extensionDataField
+        End Get
+        Set
+            Me.extensionDataField = value
+        End Set
+    End Property
+    
+    ''' <summary>
+    ''' Wire order is ordinal by name, MessageHeader then Redemptions. An element arriving after a
+    ''' later-sorted one is not bound and goes to ExtensionData.
+    ''' </summary>
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property MessageHeader() As MessageHeaderObject
+        Get
+            Return Me.MessageHeaderField
+        End Get
+        Set
+            Me.MessageHeaderField = value
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property Redemptions() As RedemptionActivityObject()
+        Get
+            Return Me.RedemptionsField
+        End Get
+        Set
+            Me.RedemptionsField = value
+        End Set
+    End Property
+End Class
+End Namespace
