@@ -2,6 +2,7 @@ Imports System.Runtime.Serialization
 
 Namespace www.fns.usda.gov.wic.universal2014
 <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+ System.SerializableAttribute(),  _
  System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
  System.Runtime.Serialization.DataContractAttribute(Name:="CardholderSearchResult", [Namespace]:="http://www.fns.usda.gov/wic/universal2014")>  _
 Partial Public Class CardholderSearchResult
