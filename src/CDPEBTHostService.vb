@@ -952,6 +952,7 @@ Public Class CDPEBTHostService
                                             .StatusCode = cardholderResult.CardholderObject.StatusCode,
                                             .TypeCode = cardholderResult.CardholderObject.TypeCode
                                         }
+                                        tempCardholderSearchResults.Cardholder = tempCardholder
 
                                         If cardholderResult.CardholderObject.MailingAddress IsNot Nothing Then
                                             Dim address As New CardHolderMailingAddress With
@@ -968,6 +969,7 @@ Public Class CDPEBTHostService
                                                     address.ZIPCode = String.Concat(address.ZIPCode, cardholderResult.CardholderObject.MailingAddress.ZipCode.ZipCodeExtended)
                                                 End If
                                             End If
+                                            tempCardholder.CardholderMailingAddress = address
 
                                         End If
 
@@ -979,6 +981,7 @@ Public Class CDPEBTHostService
                                                     .MiddleInitial = cardholderResult.CardholderObject.Name.MiddleInitial,
                                                     .Suffix = cardholderResult.CardholderObject.Name.Suffix
                                                 }
+                                            tempCardholder.CardholderPerson = cardholderPersonname
                                         End If
 
                                     End If
@@ -1824,6 +1827,7 @@ Public Class CDPEBTHostService
             parameters.IncfId = incfID
             parameters.ActionCode = actionCode
             parameters.CardNumber = cardNumber
+            parameters.EncryptedPINBlock = encryptedPINBlock
             parameters.MessageHeader = messageHeader
 
             Dim compressedMessage As Byte() = Nothing
