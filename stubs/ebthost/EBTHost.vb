@@ -75,14 +75,12 @@ Public Class EBTHost
     ''' transaction id first; "0000" means the operation may go on.
     ''' </summary>
     Private Function Answer(ByVal request As MessageHeaderObject, ByRef code As String) As MessageHeaderObject
-        If code Is Nothing Then
-            If request Is Nothing OrElse request.Password <> password Then
-                code = "0101"
-            ElseIf Not seenTransactions.Add(request.UniqueTransactionID) Then
-                code = "0121"
-            Else
-                code = "0000"
-            End If
+        If request Is Nothing OrElse request.Password <> password Then
+            code = "0101"
+        ElseIf Not seenTransactions.Add(request.UniqueTransactionID) Then
+            code = "0121"
+        Else
+            code = "0000"
         End If
         Dim header As New MessageHeaderObject With {.FunctionReturnCode = code}
         If request IsNot Nothing Then
