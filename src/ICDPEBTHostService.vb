@@ -45,10 +45,8 @@ Public Interface ICDPEBTHostService
     <FaultContract(GetType(TALMEBEXServiceException))> _
     Function AddCardholderCard(ByVal sessionID As Guid, ByVal conectedType As Byte, ByVal content() As Byte) As String
 
-    ''' <summary>
-    ''' This member has no OperationContract attribute, so WCF does not expose it as a service
-    ''' operation and clients cannot call it.
-    ''' </summary>
+    <OperationContract()> _
+    <FaultContract(GetType(TALMEBEXServiceException))> _
     Function GetCardholdersCards(ByVal sessionID As Guid, ByVal connectedType As Byte, ByVal incfID As Guid, ByVal mailingAddress As CardHolderMailingAddress, ByVal relationship As String, ByVal cardNumber As String, ByVal dateOfBirth As Date, ByVal searchStartDate As Date, ByVal searchEndDate As Date, ByVal cardholderPerson As CardHolderPerson, ByVal statusCode As String, ByVal typeCode As String, ByVal householdID As String, ByVal messageheader As MessageHeader) As EBTHostResponse(Of CardholderCards)
 
     <OperationContract()> _

@@ -67,7 +67,7 @@ Public Class CardTests
         Dim cardNumber As String = NewId()
         AddAccountWithCard(incfID, householdID, cardNumber)
 
-        Dim found = New CDPEBTHostService().GetCardholdersCards(Session, 1, incfID, New CardHolderMailingAddress With {.ZIPCode = "78701"}, Nothing, Nothing,
+        Dim found = Service().GetCardholdersCards(Session, 1, incfID, New CardHolderMailingAddress With {.ZIPCode = "78701"}, Nothing, Nothing,
             Nothing, Nothing, Nothing, New CardHolderPerson With {.FirstName = "Bea"}, Nothing, Nothing, householdID, Header("1600"))
 
         Dim result = Assert.Single(found.Result.CardholderSearchResults)
