@@ -18,6 +18,8 @@ Public Class CDPEBTHostService
     Inherits EBTHostService
     Implements ICDPEBTHostService, IDisposable
     Private disposedValue As Boolean
+    ' The session of the scheduled resend, whose calls come with connected type 4: the setting SystemSessionID
+    Private ReadOnly systemSessionID As String = System.Configuration.ConfigurationManager.AppSettings("SystemSessionID")
 
 #Region "Private Methods"
 
@@ -303,7 +305,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -544,7 +546,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -805,7 +807,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -1104,7 +1106,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -1358,7 +1360,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -1605,7 +1607,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -1817,7 +1819,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -1993,7 +1995,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -2208,7 +2210,7 @@ Public Class CDPEBTHostService
                     End If
                 End Using
             Else
-                If Not sessionID.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+                If Not sessionID.Equals(New Guid(systemSessionID)) Then
                     Throw New Exception("Session does not exist")
                 End If
             End If
@@ -2616,7 +2618,7 @@ Public Class CDPEBTHostService
 
         Try
 
-            If Not sessionId.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+            If Not sessionId.Equals(New Guid(systemSessionID)) Then
                 Throw New Exception("Session does not exist")
             End If
 
@@ -2689,7 +2691,7 @@ Public Class CDPEBTHostService
 
         Try
 
-            If Not sessionId.Equals(New Guid("02565710-22F4-41E3-961B-72445852E401")) Then
+            If Not sessionId.Equals(New Guid(systemSessionID)) Then
                 Throw New Exception("Session does not exist")
             End If
 

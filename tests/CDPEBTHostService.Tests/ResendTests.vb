@@ -30,6 +30,16 @@ Public Class ResendTests
     End Sub
 
     <Fact>
+    Public Sub Connected_type_4_takes_the_configured_system_session_only()
+        Dim householdID As String = NewId()
+        Dim configured As New Guid(System.Configuration.ConfigurationManager.AppSettings("SystemSessionID"))
+        Using service As New CDPEBTHostService()
+            Assert.Throws(Of FaultException(Of TALMEBEXServiceException))(Function() service.AddEBA(SystemSession, 4, "1", Guid.NewGuid(), NewHousehold(householdID), Header("1000")))
+            Assert.Equal("0000", service.AddEBA(configured, 4, "1", Guid.NewGuid(), NewHousehold(householdID), Header("1000")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ResendMessagesForIncomeFamily_resends_the_familys_benefit_adjustments()
         Dim incfID As Guid = Guid.NewGuid()
         Dim householdID As String = NewId()

@@ -13,6 +13,7 @@ Imports TALMEBEX.CDPEBTHostService.Services.www.fns.usda.gov.wic.universal2014
 ''' </summary>
 Public Module TestSupport
 
+    ' The running service's SystemSessionID setting (src/App.config)
     Public ReadOnly SystemSession As New Guid("02565710-22F4-41E3-961B-72445852E401")
     Public ReadOnly Session As Guid = NewSession()
 
