@@ -1055,6 +1055,7 @@ Public Class CDPEBTHostService
                 End Try
 
             End While
+            response.ReturnCode = ebtHostReturnCode
 
             If connectedType <> 4 Then
                 Me.SaveTheMessageLog(Of CardHolderGetEntity)(parameters, sessionID, incfID, dispositionCode, ebtHostReturnCode, capturedResponsePayLoad, parameters.Messageheader)

@@ -70,6 +70,7 @@ Public Class CardTests
         Dim found = Service().GetCardholdersCards(Session, 1, incfID, New CardHolderMailingAddress With {.ZIPCode = "78701"}, Nothing, Nothing,
             Nothing, Nothing, Nothing, New CardHolderPerson With {.FirstName = "Bea"}, Nothing, Nothing, householdID, Header("1600"))
 
+        Assert.Equal("0000", found.ReturnCode)
         Dim result = Assert.Single(found.Result.CardholderSearchResults)
         Assert.Equal(householdID, result.HouseholdID)
         Assert.Equal(cardNumber, result.Cardholder.CardNumber)
