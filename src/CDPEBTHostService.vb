@@ -343,40 +343,40 @@ Public Class CDPEBTHostService
                 'Map the Parameter to the respective object
                 Dim hoh As New www.fns.usda.gov.wic.universal2014.HeadOfHouseholdObject With
                     {
-                        .DateOfBirth = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).DateOfBirth
+                        .DateOfBirth = household.HeadOfHouseholdPerson.DateOfBirth
                     }
 
-                If Not String.IsNullOrWhiteSpace(DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender) Then
-                    If (DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
-                        OrElse DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
-                        hoh.Gender = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender
+                If Not String.IsNullOrWhiteSpace(household.HeadOfHouseholdPerson.Gender) Then
+                    If (household.HeadOfHouseholdPerson.Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
+                        OrElse household.HeadOfHouseholdPerson.Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
+                        hoh.Gender = household.HeadOfHouseholdPerson.Gender
                     End If
                 End If
 
-                hoh.LanguageCode = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).LanguageCode
+                hoh.LanguageCode = household.HeadOfHouseholdPerson.LanguageCode
 
 
                 Dim name As New www.fns.usda.gov.wic.universal2014.HeadOfHouseholdNameObject
-                name.First = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).FirstName
-                name.Last = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).LastName
-                name.MiddleInitial = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).MiddleInitial
-                name.Suffix = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Suffix
+                name.First = household.HeadOfHouseholdPerson.FirstName
+                name.Last = household.HeadOfHouseholdPerson.LastName
+                name.MiddleInitial = household.HeadOfHouseholdPerson.MiddleInitial
+                name.Suffix = household.HeadOfHouseholdPerson.Suffix
 
                 hoh.HeadOfHouseholdName = name
 
                 Dim hmadr As New www.fns.usda.gov.wic.universal2014.HouseholdMailingAddressObject With
                     {
-                        .AddressLine1 = DirectCast(household.HouseholdMailingAddress, MailingAddress).AddressLine1,
-                        .AddressLine2 = DirectCast(household.HouseholdMailingAddress, MailingAddress).AddressLine2,
-                        .City = DirectCast(household.HouseholdMailingAddress, MailingAddress).City,
-                        .[State] = DirectCast(household.HouseholdMailingAddress, MailingAddress).StateAbbreviation
+                        .AddressLine1 = household.HouseholdMailingAddress.AddressLine1,
+                        .AddressLine2 = household.HouseholdMailingAddress.AddressLine2,
+                        .City = household.HouseholdMailingAddress.City,
+                        .[State] = household.HouseholdMailingAddress.StateAbbreviation
                     }
 
                 Dim iHouseholdMailingAddressZipCode As New www.fns.usda.gov.wic.universal2014.HouseholdMailingAddressZipCodeObject
-                iHouseholdMailingAddressZipCode.ZipCodePrimary = DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Substring(0, 5)
-                If (DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Length > 5 AndAlso _
-                    DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Length >= 9) Then
-                    iHouseholdMailingAddressZipCode.ZipCodeExtended = DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Substring(5)
+                iHouseholdMailingAddressZipCode.ZipCodePrimary = household.HouseholdMailingAddress.ZIPCode.Substring(0, 5)
+                If (household.HouseholdMailingAddress.ZIPCode.Length > 5 AndAlso _
+                    household.HouseholdMailingAddress.ZIPCode.Length >= 9) Then
+                    iHouseholdMailingAddressZipCode.ZipCodeExtended = household.HouseholdMailingAddress.ZIPCode.Substring(5)
                 End If
                 hmadr.ZipCode = iHouseholdMailingAddressZipCode
 
@@ -594,22 +594,22 @@ Public Class CDPEBTHostService
                     }
 
                 If cardHolder.CardholderPerson IsNot Nothing Then
-                    hoh.DateOfBirth = DirectCast(cardHolder.CardholderPerson, HouseholdMember).DateOfBirth
+                    hoh.DateOfBirth = cardHolder.CardholderPerson.DateOfBirth
 
-                    If Not String.IsNullOrWhiteSpace(DirectCast(cardHolder.CardholderPerson, HouseholdMember).Gender) Then
-                        If (DirectCast(cardHolder.CardholderPerson, HouseholdMember).Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
-                            OrElse DirectCast(cardHolder.CardholderPerson, HouseholdMember).Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
-                            hoh.Gender = DirectCast(cardHolder.CardholderPerson, HouseholdMember).Gender
+                    If Not String.IsNullOrWhiteSpace(cardHolder.CardholderPerson.Gender) Then
+                        If (cardHolder.CardholderPerson.Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
+                            OrElse cardHolder.CardholderPerson.Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
+                            hoh.Gender = cardHolder.CardholderPerson.Gender
                         End If
                     End If
 
-                    hoh.LanguageCode = DirectCast(cardHolder.CardholderPerson, HouseholdMember).LanguageCode
+                    hoh.LanguageCode = cardHolder.CardholderPerson.LanguageCode
 
                     Dim name As New www.fns.usda.gov.wic.universal2014.CardholderNameObject
-                    name.First = DirectCast(cardHolder.CardholderPerson, HouseholdMember).FirstName
-                    name.Last = DirectCast(cardHolder.CardholderPerson, HouseholdMember).LastName
-                    name.MiddleInitial = DirectCast(cardHolder.CardholderPerson, HouseholdMember).MiddleInitial
-                    name.Suffix = DirectCast(cardHolder.CardholderPerson, HouseholdMember).Suffix
+                    name.First = cardHolder.CardholderPerson.FirstName
+                    name.Last = cardHolder.CardholderPerson.LastName
+                    name.MiddleInitial = cardHolder.CardholderPerson.MiddleInitial
+                    name.Suffix = cardHolder.CardholderPerson.Suffix
 
                     hoh.Name = name
                 End If
@@ -618,17 +618,17 @@ Public Class CDPEBTHostService
                 If cardHolder.CardholderMailingAddress IsNot Nothing Then
                     Dim hmadr As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressObject With
                         {
-                            .AddressLine1 = DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).AddressLine1,
-                            .AddressLine2 = DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).AddressLine2,
-                            .City = DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).City,
-                            .[State] = DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).StateAbbreviation
+                            .AddressLine1 = cardHolder.CardholderMailingAddress.AddressLine1,
+                            .AddressLine2 = cardHolder.CardholderMailingAddress.AddressLine2,
+                            .City = cardHolder.CardholderMailingAddress.City,
+                            .[State] = cardHolder.CardholderMailingAddress.StateAbbreviation
                         }
 
                     Dim iHouseholdMailingAddressZipCode As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressZipCodeObject
-                    iHouseholdMailingAddressZipCode.ZipCodePrimary = DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).ZIPCode.Substring(0, 5)
-                    If (DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).ZIPCode.Length > 5 AndAlso _
-                        DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).ZIPCode.Length >= 9) Then
-                        iHouseholdMailingAddressZipCode.ZipCodeExtended = DirectCast(cardHolder.CardholderMailingAddress, MailingAddress).ZIPCode.Substring(5)
+                    iHouseholdMailingAddressZipCode.ZipCodePrimary = cardHolder.CardholderMailingAddress.ZIPCode.Substring(0, 5)
+                    If (cardHolder.CardholderMailingAddress.ZIPCode.Length > 5 AndAlso _
+                        cardHolder.CardholderMailingAddress.ZIPCode.Length >= 9) Then
+                        iHouseholdMailingAddressZipCode.ZipCodeExtended = cardHolder.CardholderMailingAddress.ZIPCode.Substring(5)
                     End If
                     hmadr.ZipCode = iHouseholdMailingAddressZipCode
 
@@ -841,27 +841,27 @@ Public Class CDPEBTHostService
 
             Dim cardholdername As New www.fns.usda.gov.wic.universal2014.CardholderNameObject With
                         {
-                            .First = DirectCast(cardholderPerson, HouseholdMember).FirstName,
-                            .Last = DirectCast(cardholderPerson, HouseholdMember).LastName,
-                            .MiddleInitial = DirectCast(cardholderPerson, HouseholdMember).MiddleInitial,
-                            .Suffix = DirectCast(cardholderPerson, HouseholdMember).Suffix
+                            .First = cardholderPerson.FirstName,
+                            .Last = cardholderPerson.LastName,
+                            .MiddleInitial = cardholderPerson.MiddleInitial,
+                            .Suffix = cardholderPerson.Suffix
                        }
 
             Dim cardholderAddress As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressObject With
                 {
-                        .AddressLine1 = DirectCast(mailingAddress, MailingAddress).AddressLine1,
-                        .AddressLine2 = DirectCast(mailingAddress, MailingAddress).AddressLine2,
-                        .City = DirectCast(mailingAddress, MailingAddress).City,
-                        .[State] = DirectCast(mailingAddress, MailingAddress).StateAbbreviation,
+                        .AddressLine1 = mailingAddress.AddressLine1,
+                        .AddressLine2 = mailingAddress.AddressLine2,
+                        .City = mailingAddress.City,
+                        .[State] = mailingAddress.StateAbbreviation,
                         .ZipCode = New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressZipCodeObject With
                             {
-                                .ZipCodePrimary = DirectCast(mailingAddress, MailingAddress).ZIPCode.Substring(0, 5)
+                                .ZipCodePrimary = mailingAddress.ZIPCode.Substring(0, 5)
                             }
              }
 
-            If (DirectCast(mailingAddress, MailingAddress).ZIPCode.Length > 5 AndAlso
-             DirectCast(mailingAddress, MailingAddress).ZIPCode.Length >= 9) Then
-                cardholderAddress.ZipCode.ZipCodeExtended = DirectCast(mailingAddress, MailingAddress).ZIPCode.Substring(5)
+            If (mailingAddress.ZIPCode.Length > 5 AndAlso
+             mailingAddress.ZIPCode.Length >= 9) Then
+                cardholderAddress.ZipCode.ZipCodeExtended = mailingAddress.ZIPCode.Substring(5)
 
             End If
 
@@ -1150,17 +1150,17 @@ Public Class CDPEBTHostService
                 Dim hoh As New www.fns.usda.gov.wic.universal2014.CardholderObject With
                     {
                         .CardNumber = cardholder.CardNumber,
-                        .DateOfBirth = DirectCast(cardholder.CardholderPerson, HouseholdMember).DateOfBirth
+                        .DateOfBirth = cardholder.CardholderPerson.DateOfBirth
                     }
 
-                If Not String.IsNullOrWhiteSpace(DirectCast(cardholder.CardholderPerson, HouseholdMember).Gender) Then
-                    If (DirectCast(cardholder.CardholderPerson, HouseholdMember).Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
-                        OrElse DirectCast(cardholder.CardholderPerson, HouseholdMember).Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
-                        hoh.Gender = DirectCast(cardholder.CardholderPerson, HouseholdMember).Gender
+                If Not String.IsNullOrWhiteSpace(cardholder.CardholderPerson.Gender) Then
+                    If (cardholder.CardholderPerson.Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
+                        OrElse cardholder.CardholderPerson.Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
+                        hoh.Gender = cardholder.CardholderPerson.Gender
                     End If
                 End If
 
-                hoh.LanguageCode = DirectCast(cardholder.CardholderPerson, HouseholdMember).LanguageCode
+                hoh.LanguageCode = cardholder.CardholderPerson.LanguageCode
 
                 hoh.PhoneNumber = cardholder.PhoneNumber
                 hoh.ReasonCode = cardholder.ReasonCode
@@ -1169,26 +1169,26 @@ Public Class CDPEBTHostService
                 hoh.TypeCode = cardholder.TypeCode
 
                 Dim name As New www.fns.usda.gov.wic.universal2014.CardholderNameObject
-                name.First = DirectCast(cardholder.CardholderPerson, HouseholdMember).FirstName
-                name.Last = DirectCast(cardholder.CardholderPerson, HouseholdMember).LastName
-                name.MiddleInitial = DirectCast(cardholder.CardholderPerson, HouseholdMember).MiddleInitial
-                name.Suffix = DirectCast(cardholder.CardholderPerson, HouseholdMember).Suffix
+                name.First = cardholder.CardholderPerson.FirstName
+                name.Last = cardholder.CardholderPerson.LastName
+                name.MiddleInitial = cardholder.CardholderPerson.MiddleInitial
+                name.Suffix = cardholder.CardholderPerson.Suffix
 
                 hoh.Name = name
 
                 Dim hmadr As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressObject With
                {
-                   .AddressLine1 = DirectCast(cardholder.CardholderMailingAddress, MailingAddress).AddressLine1,
-                   .AddressLine2 = DirectCast(cardholder.CardholderMailingAddress, MailingAddress).AddressLine2,
-                   .City = DirectCast(cardholder.CardholderMailingAddress, MailingAddress).City,
-                   .[State] = DirectCast(cardholder.CardholderMailingAddress, MailingAddress).StateAbbreviation
+                   .AddressLine1 = cardholder.CardholderMailingAddress.AddressLine1,
+                   .AddressLine2 = cardholder.CardholderMailingAddress.AddressLine2,
+                   .City = cardholder.CardholderMailingAddress.City,
+                   .[State] = cardholder.CardholderMailingAddress.StateAbbreviation
                }
 
                 Dim iHouseholdMailingAddressZipCode As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressZipCodeObject
-                iHouseholdMailingAddressZipCode.ZipCodePrimary = DirectCast(cardholder.CardholderMailingAddress, MailingAddress).ZIPCode.Substring(0, 5)
-                If (DirectCast(cardholder.CardholderMailingAddress, MailingAddress).ZIPCode.Length > 5 AndAlso _
-                    DirectCast(cardholder.CardholderMailingAddress, MailingAddress).ZIPCode.Length >= 9) Then
-                    iHouseholdMailingAddressZipCode.ZipCodeExtended = DirectCast(cardholder.CardholderMailingAddress, MailingAddress).ZIPCode.Substring(5)
+                iHouseholdMailingAddressZipCode.ZipCodePrimary = cardholder.CardholderMailingAddress.ZIPCode.Substring(0, 5)
+                If (cardholder.CardholderMailingAddress.ZIPCode.Length > 5 AndAlso _
+                    cardholder.CardholderMailingAddress.ZIPCode.Length >= 9) Then
+                    iHouseholdMailingAddressZipCode.ZipCodeExtended = cardholder.CardholderMailingAddress.ZIPCode.Substring(5)
                 End If
                 hmadr.ZipCode = iHouseholdMailingAddressZipCode
 
@@ -1403,40 +1403,40 @@ Public Class CDPEBTHostService
                 'Map the Parameter to the respective object
                 Dim hoh As New www.fns.usda.gov.wic.universal2014.HeadOfHouseholdObject With
                     {
-                        .DateOfBirth = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).DateOfBirth
+                        .DateOfBirth = household.HeadOfHouseholdPerson.DateOfBirth
                     }
 
-                If Not String.IsNullOrWhiteSpace(DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender) Then
-                    If (DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
-                        OrElse DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
-                        hoh.Gender = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Gender
+                If Not String.IsNullOrWhiteSpace(household.HeadOfHouseholdPerson.Gender) Then
+                    If (household.HeadOfHouseholdPerson.Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
+                        OrElse household.HeadOfHouseholdPerson.Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
+                        hoh.Gender = household.HeadOfHouseholdPerson.Gender
                     End If
                 End If
 
-                hoh.LanguageCode = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).LanguageCode
+                hoh.LanguageCode = household.HeadOfHouseholdPerson.LanguageCode
 
 
                 Dim name As New www.fns.usda.gov.wic.universal2014.HeadOfHouseholdNameObject
-                name.First = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).FirstName
-                name.Last = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).LastName
-                name.MiddleInitial = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).MiddleInitial
-                name.Suffix = DirectCast(household.HeadOfHouseholdPerson, HouseholdMember).Suffix
+                name.First = household.HeadOfHouseholdPerson.FirstName
+                name.Last = household.HeadOfHouseholdPerson.LastName
+                name.MiddleInitial = household.HeadOfHouseholdPerson.MiddleInitial
+                name.Suffix = household.HeadOfHouseholdPerson.Suffix
 
                 hoh.HeadOfHouseholdName = name
 
                 Dim hmadr As New www.fns.usda.gov.wic.universal2014.HouseholdMailingAddressObject With
                     {
-                        .AddressLine1 = DirectCast(household.HouseholdMailingAddress, MailingAddress).AddressLine1,
-                        .AddressLine2 = DirectCast(household.HouseholdMailingAddress, MailingAddress).AddressLine2,
-                        .City = DirectCast(household.HouseholdMailingAddress, MailingAddress).City,
-                        .[State] = DirectCast(household.HouseholdMailingAddress, MailingAddress).StateAbbreviation
+                        .AddressLine1 = household.HouseholdMailingAddress.AddressLine1,
+                        .AddressLine2 = household.HouseholdMailingAddress.AddressLine2,
+                        .City = household.HouseholdMailingAddress.City,
+                        .[State] = household.HouseholdMailingAddress.StateAbbreviation
                     }
 
                 Dim iHouseholdMailingAddressZipCode As New www.fns.usda.gov.wic.universal2014.HouseholdMailingAddressZipCodeObject
-                iHouseholdMailingAddressZipCode.ZipCodePrimary = DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Substring(0, 5)
-                If (DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Length > 5 AndAlso _
-                    DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Length >= 9) Then
-                    iHouseholdMailingAddressZipCode.ZipCodeExtended = DirectCast(household.HouseholdMailingAddress, MailingAddress).ZIPCode.Substring(5)
+                iHouseholdMailingAddressZipCode.ZipCodePrimary = household.HouseholdMailingAddress.ZIPCode.Substring(0, 5)
+                If (household.HouseholdMailingAddress.ZIPCode.Length > 5 AndAlso _
+                    household.HouseholdMailingAddress.ZIPCode.Length >= 9) Then
+                    iHouseholdMailingAddressZipCode.ZipCodeExtended = household.HouseholdMailingAddress.ZIPCode.Substring(5)
                 End If
                 hmadr.ZipCode = iHouseholdMailingAddressZipCode
 
@@ -2415,7 +2415,7 @@ Public Class CDPEBTHostService
             ByVal entity As TALMEBEX.Services.CDPEBTHost.BusinessObjects.EBAEntity _
     ) As String Implements ICDPEBTHostService.AddEBA
 
-        Return AddEBA(sessionID, connectedType, Nothing, entity.IncfId, DirectCast(entity.Household, Household), entity.MessageHeader)
+        Return AddEBA(sessionID, connectedType, Nothing, entity.IncfId, entity.Household, entity.MessageHeader)
 
     End Function
 
@@ -2430,7 +2430,7 @@ Public Class CDPEBTHostService
 
         Try
             Dim entity As TALMEBEX.Services.CDPEBTHost.BusinessObjects.EBAEntity = Me.Decompress(Of TALMEBEX.Services.CDPEBTHost.BusinessObjects.EBAEntity)(content)
-            response = AddEBA(sessionID, connectedType, Nothing, entity.IncfId, DirectCast(entity.Household, Household), entity.MessageHeader)
+            response = AddEBA(sessionID, connectedType, Nothing, entity.IncfId, entity.Household, entity.MessageHeader)
         Catch ex As Exception
             ' Write the Error Logs
             stepCount = WriteErrorLogs(ex, sessionID, stepCount, "WCF Services - AddEBA")
@@ -2518,7 +2518,7 @@ Public Class CDPEBTHostService
              ByVal entity As TALMEBEX.Services.CDPEBTHost.BusinessObjects.EBAUpdateEntity _
     ) As String Implements ICDPEBTHostService.UpdateEBA
 
-        Return UpdateEBA(sessionID, connectedType, Nothing, entity.IncfId, entity.ActionCode, entity.EffectiveDate, DirectCast(entity.Household, Household), entity.ReasonCode, entity.NewMISAccountID, entity.MessageHeader)
+        Return UpdateEBA(sessionID, connectedType, Nothing, entity.IncfId, entity.ActionCode, entity.EffectiveDate, entity.Household, entity.ReasonCode, entity.NewMISAccountID, entity.MessageHeader)
 
     End Function
 
@@ -2534,7 +2534,7 @@ Public Class CDPEBTHostService
 
         Try
             entity = Me.Decompress(Of TALMEBEX.Services.CDPEBTHost.BusinessObjects.EBAUpdateEntity)(content)
-            response = UpdateEBA(sessionID, connectedType, Nothing, entity.IncfId, entity.ActionCode, entity.EffectiveDate, DirectCast(entity.Household, Household), entity.ReasonCode, entity.NewMISAccountID, entity.MessageHeader)
+            response = UpdateEBA(sessionID, connectedType, Nothing, entity.IncfId, entity.ActionCode, entity.EffectiveDate, entity.Household, entity.ReasonCode, entity.NewMISAccountID, entity.MessageHeader)
         Catch ex As Exception
             ' Write the Error Logs
             stepCount = WriteErrorLogs(ex, sessionID, stepCount, "WCF Services - Update EBA")
