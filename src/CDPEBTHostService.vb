@@ -583,7 +583,7 @@ Public Class CDPEBTHostService
                 stepCount = Me.LogTrail(New Exception("Mapping the Card Holder object"), sessionID, stepCount, "Add CardHolder Card")
 
                 'Map the Parameter to the respective object
-                Dim hoh As New www.fns.usda.gov.wic.universal2014.CardholderObject With
+                Dim cardholderObject As New www.fns.usda.gov.wic.universal2014.CardholderObject With
                     {
                         .CardNumber = cardHolder.CardNumber,
                         .PhoneNumber = cardHolder.PhoneNumber,
@@ -594,16 +594,16 @@ Public Class CDPEBTHostService
                     }
 
                 If cardHolder.CardholderPerson IsNot Nothing Then
-                    hoh.DateOfBirth = cardHolder.CardholderPerson.DateOfBirth
+                    cardholderObject.DateOfBirth = cardHolder.CardholderPerson.DateOfBirth
 
                     If Not String.IsNullOrWhiteSpace(cardHolder.CardholderPerson.Gender) Then
                         If (cardHolder.CardholderPerson.Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
                             OrElse cardHolder.CardholderPerson.Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
-                            hoh.Gender = cardHolder.CardholderPerson.Gender
+                            cardholderObject.Gender = cardHolder.CardholderPerson.Gender
                         End If
                     End If
 
-                    hoh.LanguageCode = cardHolder.CardholderPerson.LanguageCode
+                    cardholderObject.LanguageCode = cardHolder.CardholderPerson.LanguageCode
 
                     Dim name As New www.fns.usda.gov.wic.universal2014.CardholderNameObject
                     name.First = cardHolder.CardholderPerson.FirstName
@@ -611,12 +611,12 @@ Public Class CDPEBTHostService
                     name.MiddleInitial = cardHolder.CardholderPerson.MiddleInitial
                     name.Suffix = cardHolder.CardholderPerson.Suffix
 
-                    hoh.Name = name
+                    cardholderObject.Name = name
                 End If
 
 
                 If cardHolder.CardholderMailingAddress IsNot Nothing Then
-                    Dim hmadr As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressObject With
+                    Dim cardholderAddress As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressObject With
                         {
                             .AddressLine1 = cardHolder.CardholderMailingAddress.AddressLine1,
                             .AddressLine2 = cardHolder.CardholderMailingAddress.AddressLine2,
@@ -624,15 +624,15 @@ Public Class CDPEBTHostService
                             .[State] = cardHolder.CardholderMailingAddress.StateAbbreviation
                         }
 
-                    Dim iHouseholdMailingAddressZipCode As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressZipCodeObject
-                    iHouseholdMailingAddressZipCode.ZipCodePrimary = cardHolder.CardholderMailingAddress.ZIPCode.Substring(0, 5)
+                    Dim cardholderZipCode As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressZipCodeObject
+                    cardholderZipCode.ZipCodePrimary = cardHolder.CardholderMailingAddress.ZIPCode.Substring(0, 5)
                     If (cardHolder.CardholderMailingAddress.ZIPCode.Length > 5 AndAlso _
                         cardHolder.CardholderMailingAddress.ZIPCode.Length >= 9) Then
-                        iHouseholdMailingAddressZipCode.ZipCodeExtended = cardHolder.CardholderMailingAddress.ZIPCode.Substring(5)
+                        cardholderZipCode.ZipCodeExtended = cardHolder.CardholderMailingAddress.ZIPCode.Substring(5)
                     End If
-                    hmadr.ZipCode = iHouseholdMailingAddressZipCode
+                    cardholderAddress.ZipCode = cardholderZipCode
 
-                    hoh.MailingAddress = hmadr
+                    cardholderObject.MailingAddress = cardholderAddress
 
                 End If
 
@@ -665,7 +665,7 @@ Public Class CDPEBTHostService
                         stepCount = Me.LogTrail(New Exception("Sending the request"), sessionID, stepCount, "Add CardHolder Card")
 
                         Dim result As www.fns.usda.gov.wic.universal2014.AddCardholderCardResult = ebtChanel.AddCardholderCard( _
-                            hoh, _
+                            cardholderObject, _
                             cardHolder.HouseholdID, _
                             msgH _
                         )
@@ -1147,7 +1147,7 @@ Public Class CDPEBTHostService
                 stepCount = Me.LogTrail(New Exception("Mapping the Card Holder object"), sessionID, stepCount, "Update CardHolder Card")
 
                 'Map the Parameter to the respective object
-                Dim hoh As New www.fns.usda.gov.wic.universal2014.CardholderObject With
+                Dim cardholderObject As New www.fns.usda.gov.wic.universal2014.CardholderObject With
                     {
                         .CardNumber = cardholder.CardNumber,
                         .DateOfBirth = cardholder.CardholderPerson.DateOfBirth
@@ -1156,17 +1156,17 @@ Public Class CDPEBTHostService
                 If Not String.IsNullOrWhiteSpace(cardholder.CardholderPerson.Gender) Then
                     If (cardholder.CardholderPerson.Gender.Trim().Equals("F", System.StringComparison.CurrentCultureIgnoreCase) _
                         OrElse cardholder.CardholderPerson.Gender.Trim().Equals("M", System.StringComparison.CurrentCultureIgnoreCase)) Then
-                        hoh.Gender = cardholder.CardholderPerson.Gender
+                        cardholderObject.Gender = cardholder.CardholderPerson.Gender
                     End If
                 End If
 
-                hoh.LanguageCode = cardholder.CardholderPerson.LanguageCode
+                cardholderObject.LanguageCode = cardholder.CardholderPerson.LanguageCode
 
-                hoh.PhoneNumber = cardholder.PhoneNumber
-                hoh.ReasonCode = cardholder.ReasonCode
-                hoh.Relationship = cardholder.Relationship
-                hoh.StatusCode = cardholder.StatusCode
-                hoh.TypeCode = cardholder.TypeCode
+                cardholderObject.PhoneNumber = cardholder.PhoneNumber
+                cardholderObject.ReasonCode = cardholder.ReasonCode
+                cardholderObject.Relationship = cardholder.Relationship
+                cardholderObject.StatusCode = cardholder.StatusCode
+                cardholderObject.TypeCode = cardholder.TypeCode
 
                 Dim name As New www.fns.usda.gov.wic.universal2014.CardholderNameObject
                 name.First = cardholder.CardholderPerson.FirstName
@@ -1174,9 +1174,9 @@ Public Class CDPEBTHostService
                 name.MiddleInitial = cardholder.CardholderPerson.MiddleInitial
                 name.Suffix = cardholder.CardholderPerson.Suffix
 
-                hoh.Name = name
+                cardholderObject.Name = name
 
-                Dim hmadr As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressObject With
+                Dim cardholderAddress As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressObject With
                {
                    .AddressLine1 = cardholder.CardholderMailingAddress.AddressLine1,
                    .AddressLine2 = cardholder.CardholderMailingAddress.AddressLine2,
@@ -1184,15 +1184,15 @@ Public Class CDPEBTHostService
                    .[State] = cardholder.CardholderMailingAddress.StateAbbreviation
                }
 
-                Dim iHouseholdMailingAddressZipCode As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressZipCodeObject
-                iHouseholdMailingAddressZipCode.ZipCodePrimary = cardholder.CardholderMailingAddress.ZIPCode.Substring(0, 5)
+                Dim cardholderZipCode As New www.fns.usda.gov.wic.universal2014.CardholderMailingAddressZipCodeObject
+                cardholderZipCode.ZipCodePrimary = cardholder.CardholderMailingAddress.ZIPCode.Substring(0, 5)
                 If (cardholder.CardholderMailingAddress.ZIPCode.Length > 5 AndAlso _
                     cardholder.CardholderMailingAddress.ZIPCode.Length >= 9) Then
-                    iHouseholdMailingAddressZipCode.ZipCodeExtended = cardholder.CardholderMailingAddress.ZIPCode.Substring(5)
+                    cardholderZipCode.ZipCodeExtended = cardholder.CardholderMailingAddress.ZIPCode.Substring(5)
                 End If
-                hmadr.ZipCode = iHouseholdMailingAddressZipCode
+                cardholderAddress.ZipCode = cardholderZipCode
 
-                hoh.MailingAddress = hmadr
+                cardholderObject.MailingAddress = cardholderAddress
 
                 stepCount = Me.LogTrail(New Exception("Mapping the Message Header"), sessionID, stepCount, "Update CardHolder Card")
 
@@ -1224,7 +1224,7 @@ Public Class CDPEBTHostService
 
                         Dim result As www.fns.usda.gov.wic.universal2014.UpdateCardholderCardResult = ebtChanel.UpdateCardholderCard( _
                                 actionCode, _
-                                hoh, _
+                                cardholderObject, _
                                 replacementCardNumber, _
                                 effectiveDate, _
                                 cardholder.HouseholdID, _
