@@ -2602,7 +2602,7 @@ Public Class CDPEBTHostService
     End Function
 
 
-#Region "Resend - UOW 1003 and 3005"
+#Region "Resend"
 
 
     ''' <summary>
@@ -2811,7 +2811,7 @@ Public Class CDPEBTHostService
                             End Select
 
                             'update the success Count
-                            If dispositionCode.Trim.Equals("S".Trim, StringComparison.CurrentCultureIgnoreCase) Then
+                            If dispositionCode.Trim.Equals("S", StringComparison.CurrentCultureIgnoreCase) Then
                                 successCount += 1
                             End If
 
