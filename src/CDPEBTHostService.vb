@@ -201,7 +201,7 @@ Public Class CDPEBTHostService
     ''' <returns></returns>
     Private Function CreateMessageHeader(ByVal source As www.fns.usda.gov.wic.universal2014.MessageHeaderObject) As MessageHeader
 
-        Dim returnMessageHeader As New MessageHeader With {
+        Return New MessageHeader With {
             .ClinicID = source.ClinicID,
             .FunctionReturnCode = source.FunctionReturnCode,
             .ICDVersion = source.ICDVersion,
@@ -217,7 +217,6 @@ Public Class CDPEBTHostService
             .WICStateAgencyID = source.WICStateAgencyID,
             .WorkstationID = source.WorkstationID
         }
-        Return returnMessageHeader
 
     End Function
 
@@ -228,7 +227,7 @@ Public Class CDPEBTHostService
     ''' <returns></returns>
     Private Function CreateMessageHeader(ByVal source As MessageHeader) As MessageHeader
 
-        Dim returnMessageHeader As New MessageHeader With {
+        Return New MessageHeader With {
             .ClinicID = source.ClinicID,
             .FunctionReturnCode = source.FunctionReturnCode,
             .ICDVersion = source.ICDVersion,
@@ -244,7 +243,6 @@ Public Class CDPEBTHostService
             .WICStateAgencyID = source.WICStateAgencyID,
             .WorkstationID = source.WorkstationID
         }
-        Return returnMessageHeader
 
     End Function
 
@@ -270,9 +268,7 @@ Public Class CDPEBTHostService
         End With
 
         Dim channelFactory As New ChannelFactory(Of UniversalInterface)(basicAuthentication, clientAddress)
-        Dim chanel As UniversalInterface = channelFactory.CreateChannel()
-
-        Return chanel
+        Return channelFactory.CreateChannel()
 
     End Function
 
